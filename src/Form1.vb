@@ -296,9 +296,9 @@ Public Class Form1
         Dim report_path As String = Application.StartupPath
         Dim S_CurTemp As String
 
-        ' Strips the file name from the executable path. For "C:\App\x.exe" the last "\" is at
-        ' index 6, so 12 - 6 = 6 characters are removed, leaving "C:\App".
-        spaces = path.LastIndexOf("\")
+        ' Strips the file name from the executable path. For "C:\App\x.exe" the last separator is
+        ' at index 6, so 12 - 6 = 6 characters are removed, leaving "C:\App".
+        spaces = path.LastIndexOf(System.IO.Path.DirectorySeparatorChar)
         length = Len(path)
 
         length = length - spaces
@@ -2154,39 +2154,6 @@ Public Class Form1
 
 #End Region
 
-#Region "Getroot Routine:"
-
-
-    Private Function GetRoot(ByVal sInput As String) As String
-
-        Dim i As Integer
-        Dim numChars As Integer
-        Dim Temp As Integer
-        ' This local hides the field of the same name, so the field is never changed here.
-        Dim RootDomain As String
-
-        i = InStr(1, sInput, "http://", CompareMethod.Text)
-        If i > 0 Then
-            i = i + 7
-        Else
-            GetRoot = ""
-            'Error, bad input
-            Exit Function
-        End If
-        Temp = InStr(i, sInput, "/", CompareMethod.Text)
-        If Temp < 1 Then
-            ' With no "/" after the host, the rest of the string is taken.
-            Temp = Len(sInput) + 1
-        End If
-
-        numChars = Temp - i
-        RootDomain = Mid(sInput, i, numChars)
-
-        GetRoot = RootDomain
-
-    End Function
-
-#End Region
 
 #Region "Structures:"
 

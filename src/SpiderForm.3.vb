@@ -204,4 +204,53 @@ Partial Public Class SpiderForm
 
     End Sub
 
+#Region "Getroot Routine:"
+
+
+    Private Function GetRoot(ByVal sInput As String) As String
+
+        Dim i As Integer
+        Dim numChars As Integer
+        Dim Temp As Integer
+        Dim RootDomain As String
+
+        i = InStr(1, sInput, "http://", CompareMethod.Text)
+        If i > 0 Then
+            i = i + 7
+        Else
+            GetRoot = ""
+            'Error, bad input
+            Exit Function
+        End If
+        Temp = InStr(i, sInput, "/", CompareMethod.Text)
+        If Temp < 1 Then
+            ' With no "/" after the host, the rest of the string is taken.
+            Temp = Len(sInput) + 1
+        End If
+
+        numChars = Temp - i
+        RootDomain = Mid(sInput, i, numChars)
+
+        GetRoot = RootDomain
+
+    End Function
+
+#End Region
+
+    ' show the current task in the progress window
+    Private Function FormUpdater(ByVal sMessage As String) As Boolean
+        Message1.Text = sMessage
+        Return True
+    End Function
+
+    ' True when the URL list already holds this address
+    Private Function LookForMatch(ByVal sUrl As String) As Boolean
+        Return URL.Contains(sUrl)
+    End Function
+
+    ' True when the address's host is the scan's root domain
+    Private Function IsInternal(ByVal sUrl As String) As Boolean
+        Return LCase(GetRoot(sUrl)) = LCase(m_RootDomain)
+    End Function
+
 End Class

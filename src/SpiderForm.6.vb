@@ -69,6 +69,7 @@ Partial Public Class SpiderForm
         If Not m_WebString = vbNullString Then 'check to make sure webstring is not empty
 
             'perform html checks/rules
+            HTMLRx1.WebString = m_WebString
             bHTMLRxSuccess = HTMLRx1.Initialize()
 
             bReturn1 = HTMLRx1.Rule01()
