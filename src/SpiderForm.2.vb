@@ -446,6 +446,151 @@ Partial Public Class SpiderForm
         Timer1.Enabled = True
     End Sub
 
+    ''' <summary>
+    ''' Runs the scan once: spiders the site from m_ScanURL, has the workers scan every entry, then
+    ''' writes the report. A stop (m_bKeepSpidering False) ends both phases at the next step.
+    ''' </summary>
+    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+        Timer1.Enabled = False
+        m_StartScan = Now
+        RootLabel.Text = "Root Address : " & m_ScanURL
+
+        AddNewItem()
+        URL(m_idx) = m_ScanURL
+
+        'spider the internal pages, in the order they were found
+        Dim i As Integer = 0
+        While i < URL.Count And m_bKeepSpidering
+            If Spidered(i) = False And UrlType(i) <> 2 And Not IsExcluded(URL(i)) Then
+                FormUpdater("Spidering " & URL(i))
+                m_WebString = ""
+                Spider(URL(i))
+                Spidered(i) = True
+                If m_optionScanHTMLDoctor And HTMLHandler(URL(i)) Then
+                    HTMLError(i) = HTMLRx1.Errors
+                    HTMLWarning(i) = HTMLRx1.Warnings
+                    HTMLRecommendation(i) = HTMLRx1.Recommendations
+                    m_HTMLProblemNum = m_HTMLProblemNum + 1
+                End If
+                ShowProgress()
+            End If
+            i = i + 1
+        End While
+
+        'scan every entry, at most optionThreadNum at a time
+        Dim Workers() As Scanner_v1 = {Task1, Task2, Task3, Task4, Task5, Task6, Task7, Task8, Task9, Task10, _
+            Task11, Task12, Task13, Task14, Task15, Task16, Task17, Task18, Task19, Task20, _
+            Task21, Task22, Task23, Task24, Task25, Task26, Task27, Task28, Task29, Task30, _
+            Task31, Task32, Task33, Task34, Task35, Task36, Task37, Task38, Task39, Task40, _
+            Task41, Task42, Task43, Task44, Task45, Task46, Task47, Task48, Task49, Task50}
+        Dim WorkerItem(49) As Integer
+        Dim iThreads As Integer = Math.Min(Math.Max(m_threadnum, 1), 50)
+        Dim iNext As Integer = 0
+        Dim bBusy As Boolean = True
+        Dim w As Integer
+        For w = 0 To 49
+            WorkerItem(w) = -1
+        Next
+        While m_bKeepSpidering And (bBusy Or iNext < URL.Count)
+            bBusy = False
+            For w = 0 To iThreads - 1
+                If Workers(w).IsBusy Then
+                    bBusy = True
+                Else
+                    If WorkerItem(w) >= 0 Then TakeResults(Workers(w), WorkerItem(w))
+                    WorkerItem(w) = -1
+                    If iNext < URL.Count Then
+                        FormUpdater("Scanning " & URL(iNext))
+                        IsThreading(iNext) = True
+                        WorkerItem(w) = iNext
+                        Workers(w).ScanURL = URL(iNext)
+                        Workers(w).IsBusy = True
+                        Dim worker As New Thread(AddressOf Workers(w).ScanPage)
+                        worker.IsBackground = True
+                        worker.Start()
+                        iNext = iNext + 1
+                        bBusy = True
+                    End If
+                End If
+            Next
+            ShowProgress()
+            Thread.Sleep(20)
+        End While
+
+        m_DoneScan = Now
+        FormUpdater("Writing the report")
+        ReportWriter2(m_ScanURL)
+        FormUpdater("Scan complete. Report : " & m_ReportPath & m_FileName)
+        ShowProgress()
+        ButtonClose.Enabled = True
+        'a scheduled scan closes itself
+        If m_AutoScan > 0 Then Timer2.Enabled = True
+    End Sub
+
+    ' copy one worker's findings into entry i
+    Private Sub TakeResults(ByVal Worker As Scanner_v1, ByVal i As Integer)
+        OACDictionaryMatch(i) = Worker.OACMatch
+        HLDictionaryMatch(i) = Worker.HLMatch
+        GamblDictionaryMatch(i) = Worker.CasinoMatch
+        UserDictionaryMatch(i) = Worker.UserMatch
+        If m_optionScanBrokenLinks Then LinkStatus(i) = Worker.BrokenStatus
+        If m_optionScanCryptoRedirect And Worker.RedirectStatus <> "" Then LinkStatus(i) = Worker.RedirectStatus
+        If LinkStatus(i) <> "" Then m_BrokenNum = m_BrokenNum + 1
+        If (Worker.OACMatch & Worker.HLMatch & Worker.CasinoMatch & Worker.UserMatch) <> "" Then m_MatchNum = m_MatchNum + 1
+        IsThreading(i) = False
+        Scanned(i) = True
+        If UrlType(i) = 2 Then
+            m_ExternalScanNum = m_ExternalScanNum + 1
+        Else
+            m_InternalScanNum = m_InternalScanNum + 1
+        End If
+    End Sub
+
+    ' True when the address ends in an extension of ExcludedList
+    Private Function IsExcluded(ByVal sUrl As String) As Boolean
+        For Each sExt As String In ExcludedList
+            If sExt <> "" AndAlso sUrl.EndsWith(sExt, StringComparison.OrdinalIgnoreCase) Then Return True
+        Next
+        Return False
+    End Function
+
+    ' show the counters and progress bars, and let the window answer
+    Private Sub ShowProgress()
+        Dim i, iSpiderLeft, iExternalLeft, iDone As Integer
+        For i = 0 To URL.Count - 1
+            If Spidered(i) = False Then iSpiderLeft = iSpiderLeft + 1
+            If UrlType(i) = 2 And Scanned(i) = False Then iExternalLeft = iExternalLeft + 1
+            If Scanned(i) Then iDone = iDone + 1
+        Next
+        InternalLinksLabel.Text = CStr(m_iInternalCount)
+        ExternalLinksLabel.Text = CStr(m_iExternalCount)
+        m_iTotalLinksLabel.Text = CStr(URL.Count)
+        InternalScanNumLabel.Text = CStr(m_InternalScanNum)
+        ExternalScanNumLabel.Text = CStr(m_ExternalScanNum)
+        TotalScannedLabel.Text = CStr(iDone)
+        SpideredLabel.Text = CStr(iSpiderLeft)
+        ExternalLeftLabel.Text = CStr(iExternalLeft)
+        DictionaryLabel.Text = CStr(m_MatchNum)
+        BrokenLabel.Text = CStr(m_BrokenNum)
+        HTMLLabel.Text = CStr(m_HTMLProblemNum)
+        AllLeftLabel.Text = CStr(URL.Count - iDone)
+        ScanBar.Maximum = Math.Max(URL.Count, 1)
+        ScanBar.Value = iDone
+        ProgressBar1.Maximum = Math.Max(URL.Count * 2, 1)
+        ProgressBar1.Value = URL.Count - iSpiderLeft + iDone
+        Application.DoEvents()
+    End Sub
+
+    ' a scheduled scan has written its report: close the window
+    Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
+        Timer2.Enabled = False
+        CloseForm()
+    End Sub
+
+    Private Sub ButtonClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonClose.Click
+        CloseForm()
+    End Sub
+
     Public Sub [Clear]()
     End Sub
 

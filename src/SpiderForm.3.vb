@@ -81,6 +81,8 @@ Partial Public Class SpiderForm
                         If (IsInternal(sUrl) = True) And (m_iInternalCount < m_optionSpiderLimit) Then
                             AddNewItem()    'Increase the array dimension
                             UrlType(m_idx) = 1
+                            URL(m_idx) = sUrl        'Add url to the array
+                            ParentURL(m_idx) = strURIThatGotUsHere.ToString      'Tracks  the page where link was found
                             m_iInternalCount = m_iInternalCount + 1  'Increments the number of internal links recorded.
                         End If
 
@@ -88,12 +90,12 @@ Partial Public Class SpiderForm
                         If (IsInternal(sUrl) = False) And (m_iExternalCount < m_optionScanLimit) Then    'Won't count external links
                             AddNewItem()
                             UrlType(m_idx) = 2  'Marks the Index number for external links
+                            URL(m_idx) = sUrl
+                            ParentURL(m_idx) = strURIThatGotUsHere.ToString
                             Spidered(m_idx) = True
                             m_iExternalCount = m_iExternalCount + 1  'Increments the number of external links recorded.
                         End If
 
-                        URL(m_idx) = sUrl        'Add url to the array
-                        ParentURL(m_idx) = strURIThatGotUsHere.ToString      'Tracks  the page where link was found
                         ' The total is recomputed from both counters, so it includes external
                         ' links too.
                         m_iTotalLinks = m_iInternalCount + m_iExternalCount   'Tracks the total number of internal 'good' links for display.
@@ -122,6 +124,8 @@ Partial Public Class SpiderForm
                         If (IsInternal(sUrl) = True) And (m_iInternalCount < m_optionSpiderLimit) Then
                             AddNewItem()    'Increase the array dimension
                             UrlType(m_idx) = 1
+                            URL(m_idx) = sUrl        'Add url to the array
+                            ParentURL(m_idx) = strURIThatGotUsHere.ToString      'Tracks  the page where link was found
                             m_iInternalCount = m_iInternalCount + 1  'Increments the number of internal links recorded.
                         End If
 
@@ -129,12 +133,12 @@ Partial Public Class SpiderForm
                         If (IsInternal(sUrl) = False) And (m_iExternalCount < m_optionScanLimit) Then    'Won't count external links
                             AddNewItem()
                             UrlType(m_idx) = 2  'Marks the Index number for external links
+                            URL(m_idx) = sUrl
+                            ParentURL(m_idx) = strURIThatGotUsHere.ToString
                             Spidered(m_idx) = True
                             m_iExternalCount = m_iExternalCount + 1  'Increments the number of external links recorded.
                         End If
 
-                        URL(m_idx) = sUrl        'Add url to the array
-                        ParentURL(m_idx) = strURIThatGotUsHere.ToString      'Tracks  the page where link was found
                         m_iTotalLinks = m_iInternalCount + m_iExternalCount   'Tracks the total number of internal 'good' links for display.
 
                     End If

@@ -1,0 +1,67 @@
+Imports System.IO
+
+Public Class Form1Tests
+
+    <Fact>
+    Public Sub StartLoadsFirstRunDefaultsMakesFoldersAndShowsHelp()
+        ClearOptions()
+        Dim reports As String = Path.Combine(ProgramFolder(), "Reports")
+        If Directory.Exists(reports) Then Directory.Delete(reports, True)
+
+        Dim main As Form1 = StartMain()
+
+        Assert.True(Directory.Exists(reports))
+        Assert.Equal(30, Member(main, "optionTimeOut"))
+        Assert.Equal(200, Member(main, "optionSpiderLimit"))
+        Assert.Equal(25, Member(main, "optionScanLimit"))
+        Assert.Equal(50, Member(main, "optionThreadNum"))
+        Assert.Equal(True, Member(main, "optionScanOAC"))
+        Assert.Equal(False, Member(main, "optionScanHTMLDoctor"))
+        Assert.Equal(0, Member(main, "optionScheduler"))
+        Assert.Equal(Member(main, "optionHelpPath") & "help.html", Browser(main).LocationURL)
+        Assert.Contains("JalteVo Lite Help", Browser(main).Text)
+        main.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub OptionsOkIsSavedAndReadBackAndCancelRollsBack()
+        ClearOptions()
+        Dim main As Form1 = StartMain()
+        WhileModal(Sub() Click(main, "mnuOptions"),
+                   Sub(f)
+                       If TypeOf f Is OptionsForm Then
+                           CType(Member(f, "UpDnTimeOut"), NumericUpDown).Value = 45
+                           Click(f, "ButtonOK")
+                       End If
+                   End Sub)
+        WhileModal(Sub() Click(main, "mnuOptions"),
+                   Sub(f)
+                       If TypeOf f Is OptionsForm Then
+                           CType(Member(f, "UpDnSpider"), NumericUpDown).Value = 7
+                           Click(f, "ButtonCancel")
+                       End If
+                   End Sub)
+        main.Dispose()
+
+        Dim restarted As New Form1
+        CallPrivate(restarted, "GetRegistryData2")
+        Assert.Equal(45, Member(restarted, "optionTimeOut"))
+        Assert.Equal(200, Member(restarted, "optionSpiderLimit"))
+    End Sub
+
+    <Fact>
+    Public Sub AboutShowsTheSplashWithItsButtonWhichClosesIt()
+        Dim main As Form1 = StartMain()
+        Dim seen As String = ""
+        WhileModal(Sub() Click(main, "mnuAbout"),
+                   Sub(f)
+                       If TypeOf f Is Splash AndAlso CType(Member(f, "Button1"), Button).Visible Then
+                           seen = f.Controls.Cast(Of Control).First(Function(c) TypeOf c Is Label).Text
+                           Click(f, "Button1")
+                       End If
+                   End Sub)
+        Assert.Equal("JalteVo Lite Version 1.6.1", seen)
+        main.Dispose()
+    End Sub
+
+End Class
