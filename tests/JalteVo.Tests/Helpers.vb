@@ -54,8 +54,8 @@ Module Helpers
 
     ' presses the message box button that carries this text
     Sub Answer(ByVal f As Form, ByVal buttonText As String)
-        For Each c As Control In f.Controls
-            If TypeOf c Is Button AndAlso c.Text.Replace("&", "") = buttonText Then CType(c, Button).PerformClick()
+        For Each b As Button In CType(f.GetType().GetField("buttons", Flags).GetValue(f), Button())
+            If b IsNot Nothing AndAlso b.Text.Replace("&", "") = buttonText Then b.PerformClick()
         Next
     End Sub
 

@@ -1,0 +1,89 @@
+Imports System.IO
+Imports Microsoft.Win32
+
+Public Class ScanTests
+
+    Private Shared Sub SetOption(ByVal name As String, ByVal value As String)
+        Registry.CurrentUser.CreateSubKey("Software\\JalteVo\\Startup").SetValue(name, value)
+    End Sub
+
+    ' Scan Now as a user runs it: the address typed at the prompt, Close pressed when the scan is done
+    Private Shared Function ScanNow(ByVal main As Form1, ByVal address As String, Optional ByVal stopScan As Boolean = False) As String
+        Dim prompted As Boolean = False
+        WhileModal(Sub() CallPrivate(main, "ScanNow", True),
+                   Sub(f)
+                       If TypeOf f Is SpiderForm Then
+                           If stopScan AndAlso CType(Member(f, "URL"), ArrayList).Count > 1 Then
+                               stopScan = False
+                               f.BeginInvoke(New Action(Sub() Click(f, "StopButton")))
+                           ElseIf CType(Member(f, "Message1"), Label).Text.StartsWith("Scan complete") Then
+                               Click(f, "ButtonClose")
+                           End If
+                       ElseIf MessageText(f) IsNot Nothing AndAlso MessageText(f).Contains("Stop Scanning") Then
+                           Answer(f, "OK")
+                       ElseIf Not TypeOf f Is Form1 AndAlso Not prompted Then
+                           prompted = True
+                           f.Controls.OfType(Of TextBox).First().Text = address
+                           f.AcceptButton.PerformClick()
+                       End If
+                   End Sub)
+        Return File.ReadAllText(Browser(main).LocationURL)
+    End Function
+
+    <Fact>
+    Public Sub ScanNowReportsMatchesBrokenAndRedirectedLinksAndHTMLFindingsWithinTheLimits()
+        ClearOptions()
+        SetOption("SpiderLimit", "4")
+        SetOption("ScanLimit", "1")
+        SetOption("ScanHTMLDoctor", "T")
+        SetOption("NoReport", "F")
+        Using site As New TestSite
+            Dim main As Form1 = StartMain()
+            Dim report As String = ScanNow(main, site.Url)
+            main.Dispose()
+
+            Assert.Contains("Number of Internal Pages Found : </b></td><td><font face=courier>4<", report)
+            Assert.Contains("Number of External Links Found : </b></td><td><font face=courier>1<", report)
+            Assert.DoesNotContain("href=""" & site.Url & "about.html", report)
+            Assert.DoesNotContain("friend.html", report)
+            Assert.Contains("Matched Keyword List : casino  poker  ", report)
+            Assert.Contains("Matched Keyword List : xxx  ", report)
+            Assert.Contains("Broken link : 404 Not Found", report)
+            Assert.Contains("Redirected to " & site.Url & "about.html", report)
+            Assert.Contains(site.Url & "shop.html</a></td><td><font face=verdana size=2>Error : The page has no TITLE element.", report)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub StopScanKeepsWhatWasFoundInTheReport()
+        ClearOptions()
+        Using site As New TestSite
+            Dim main As Form1 = StartMain()
+            Dim report As String = ScanNow(main, site.Url, True)
+            main.Dispose()
+
+            Assert.Contains("Root Address : </b></td><td><font face=courier>" & site.Url, report)
+            Assert.Contains("HTML Doctor Findings", report)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ScheduledScanUsesTheStoredAddressWithoutPromptAndClosesItself()
+        ClearOptions()
+        SetOption("Scheduler", "1")
+        SetOption("ScanHour", "1")
+        Using site As New TestSite
+            SetOption("DemoModeURL", site.Url)
+            Dim main As Form1 = StartMain()
+            Dim prompted As Boolean = False
+            WhileModal(Sub() CallPrivate(main, "ScheduleTimer_Tick", Nothing, EventArgs.Empty),
+                       Sub(f) prompted = prompted Or Not (TypeOf f Is Form1 Or TypeOf f Is SpiderForm))
+            Dim report As String = File.ReadAllText(Browser(main).LocationURL)
+            main.Dispose()
+
+            Assert.False(prompted)
+            Assert.Contains(site.External & "partner.html</a><br>1 dictionary matches found.", report)
+        End Using
+    End Sub
+
+End Class
