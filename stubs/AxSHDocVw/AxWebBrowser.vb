@@ -52,9 +52,12 @@ Namespace AxSHDocVw
             End Get
         End Property
 
+        ' Going to the page already shown reloads it and leaves the history as it is.
         Public Sub Navigate2(ByVal URL As Object)
-            If m_Location <> "" Then m_Back.Push(m_Location)
-            m_Forward.Clear()
+            If m_Location <> "" And m_Location <> CStr(URL) Then
+                m_Back.Push(m_Location)
+                m_Forward.Clear()
+            End If
             Show(CStr(URL))
         End Sub
 
