@@ -339,6 +339,7 @@ Partial Public Class SpiderForm
         If m_Address1 = "" Or m_Address2 = "" Then Exit Sub ' do not send email, if no addressing information exists.
 
         If m_Address1 <> "" Then tmpMessage1.From = m_Address1
+        If m_Address1 <> "" Then tmpMessage2.From = m_Address1
         If m_Address2 <> "" Then tmpMessage1.To = m_Address2
         If m_Address3 <> "" Then tmpMessage1.Cc = m_Address3
         If m_Address4 <> "" Then tmpMessage2.To = m_Address4

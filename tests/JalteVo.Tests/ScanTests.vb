@@ -3,12 +3,12 @@ Imports Microsoft.Win32
 
 Public Class ScanTests
 
-    Private Shared Sub SetOption(ByVal name As String, ByVal value As String)
+    Friend Shared Sub SetOption(ByVal name As String, ByVal value As String)
         Registry.CurrentUser.CreateSubKey("Software\\JalteVo\\Startup").SetValue(name, value)
     End Sub
 
     ' Scan Now as a user runs it: the address typed at the prompt, Close pressed when the scan is done
-    Private Shared Function ScanNow(ByVal main As Form1, ByVal address As String, Optional ByVal stopScan As Boolean = False) As String
+    Friend Shared Function ScanNow(ByVal main As Form1, ByVal address As String, Optional ByVal stopScan As Boolean = False) As String
         Dim prompted As Boolean = False
         WhileModal(Sub() CallPrivate(main, "ScanNow", True),
                    Sub(f)
