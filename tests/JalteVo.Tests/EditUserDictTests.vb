@@ -2,16 +2,20 @@ Imports System.IO
 
 Public Class EditUserDictTests
 
-    ' the command lines of the running editor stand-ins
-    Private Shared Function Editors() As String()
-        Return Directory.GetDirectories("/proc").Select(Function(d) Path.Combine(d, "cmdline")).Where(Function(f) File.Exists(f)) _
-            .Select(Function(f)
-                        Try
-                            Return File.ReadAllText(f)
-                        Catch
-                            Return ""
-                        End Try
-                    End Function).Where(Function(c) c.Contains("notepad.exe")).ToArray()
+    ' the running editor stand-ins, by process id and command line
+    Private Shared Function Editors() As Dictionary(Of Integer, String)
+        Dim found As New Dictionary(Of Integer, String)
+        For Each folder As String In Directory.GetDirectories("/proc")
+            Dim id As Integer
+            If Integer.TryParse(Path.GetFileName(folder), id) Then
+                Try
+                    Dim command As String = File.ReadAllText(Path.Combine(folder, "cmdline"))
+                    If command.Contains("notepad.exe") Then found(id) = command
+                Catch
+                End Try
+            End If
+        Next
+        Return found
     End Function
 
     <Fact>
@@ -26,18 +30,18 @@ Public Class EditUserDictTests
         Environment.CurrentDirectory = ProgramFolder()
         Try
             Click(main, "MenuEditUserDict")
-            Dim started() As String = {}
+            Dim started As New Dictionary(Of Integer, String)
             For i As Integer = 1 To 50
                 started = Editors()
-                If started.Length > 0 Then Exit For
+                If started.Count > 0 Then Exit For
                 Threading.Thread.Sleep(100)
             Next
             Assert.Single(started)
-            Assert.EndsWith("notepad.exe" & ChrW(0) & dictionaries & "UserDict.txt" & ChrW(0), started(0))
+            Assert.EndsWith("notepad.exe" & ChrW(0) & dictionaries & "UserDict.txt" & ChrW(0), started.Values.First())
         Finally
             Environment.CurrentDirectory = folder
-            For Each p As Process In Process.GetProcessesByName("notepad")
-                p.Kill()
+            For Each id As Integer In Editors().Keys
+                Process.GetProcessById(id).Kill()
             Next
         End Try
         main.Dispose()

@@ -50,6 +50,41 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub OptionsGuardAllScansOffAndAskAgreementBeforePublishingKeywords()
+        ClearOptions()
+        Dim main As Form1 = StartMain()
+        Dim messages As New List(Of String)
+        Dim pressed As Boolean = False
+        WhileModal(Sub() Click(main, "mnuOptions"),
+                   Sub(f)
+                       If MessageText(f) IsNot Nothing Then
+                           messages.Add(MessageText(f))
+                           Answer(f, If(MessageText(f).Contains("older than 18"), "Yes", "OK"))
+                       ElseIf TypeOf f Is OptionsForm And Not pressed Then
+                           pressed = True
+                           For Each box As String In {"CheckBoxOAC", "CheckBoxHL", "CheckBoxCasino", "CheckBoxUser", "CheckBoxBrokenLinks", "CheckBoxRedirectLinks", "CheckBoxHTMLDoctor"}
+                               CType(Member(f, box), CheckBox).Checked = False
+                           Next
+                           f.BeginInvoke(New Action(Sub()
+                                                        CType(Member(f, "CheckBoxNoReport"), CheckBox).Checked = False
+                                                        Click(f, "ButtonOK")
+                                                        Click(f, "ButtonOK")
+                                                    End Sub))
+                       End If
+                   End Sub)
+        main.Dispose()
+
+        Assert.Equal(2, messages.Count)
+        Assert.Contains("older than 18", messages(0))
+        Assert.Contains("turned off all scan options", messages(1))
+        Dim restarted As New Form1
+        CallPrivate(restarted, "GetRegistryData2")
+        Assert.Equal(True, Member(restarted, "optionScanOAC"))
+        Assert.Equal(False, Member(restarted, "optionScanHL"))
+        Assert.Equal(False, Member(restarted, "optionNoReport"))
+    End Sub
+
+    <Fact>
     Public Sub AboutShowsTheSplashWithItsButtonWhichClosesIt()
         Dim main As Form1 = StartMain()
         Dim seen As String = ""

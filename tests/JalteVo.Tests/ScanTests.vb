@@ -21,7 +21,7 @@ Public Class ScanTests
                            End If
                        ElseIf MessageText(f) IsNot Nothing AndAlso MessageText(f).Contains("Stop Scanning") Then
                            Answer(f, "OK")
-                       ElseIf Not TypeOf f Is Form1 AndAlso Not prompted Then
+                       ElseIf f.AcceptButton IsNot Nothing AndAlso f.Controls.OfType(Of TextBox).Any() AndAlso Not prompted Then
                            prompted = True
                            f.Controls.OfType(Of TextBox).First().Text = address
                            f.AcceptButton.PerformClick()
