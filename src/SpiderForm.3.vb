@@ -48,6 +48,7 @@ Partial Public Class SpiderForm
             strURIThatGotUsHere = objResponse.ResponseUri.ToString()
             srHTML = New StreamReader(objResponse.GetResponseStream())
             strHTML = srHTML.ReadToEnd()
+            objResponse.Close()
             m_WebString = strHTML.ToString
             ' This captures an href value up to whitespace, '>' or a double quote. The lookahead
             ' skips '#', mailto, news, location. and javascript values, and any href whose

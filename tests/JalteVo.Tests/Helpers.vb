@@ -61,7 +61,11 @@ Module Helpers
 
     ' the program's options start from nothing, as on a first run
     Sub ClearOptions()
-        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\\JalteVo", False)
+        Dim key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\\JalteVo\\Startup")
+        For Each name As String In key.GetValueNames()
+            key.DeleteValue(name)
+        Next
+        key.Close()
     End Sub
 
     ' the main window, started as the program starts it

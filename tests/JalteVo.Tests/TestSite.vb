@@ -64,6 +64,7 @@ Public Class TestSite
             ElseIf Pages.ContainsKey(path) Then
                 Dim body As Byte() = Encoding.UTF8.GetBytes(Pages(path))
                 context.Response.ContentType = "text/html"
+                context.Response.ContentLength64 = body.Length
                 context.Response.OutputStream.Write(body, 0, body.Length)
             Else
                 context.Response.StatusCode = 404
