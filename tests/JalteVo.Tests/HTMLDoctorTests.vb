@@ -27,45 +27,32 @@ Public Class HTMLDoctorTests
     End Sub
 
     <Theory>
-    <InlineData("Rule01", "<title>Shop</title>", "", "The page has no TITLE element.")>
-    <InlineData("Rule04", "<body id=""top"">", "", "The page has no BODY element.")>
-    <InlineData("Rule06", "<head>", "", "The page has no HEAD element.")>
-    <InlineData("Rule07", "<title>Shop</title>", "<title> </title>", "The page's TITLE is empty.")>
-    <InlineData("Rule08", "<title>Shop</title>", "<title>Shop</title><title>Again</title>", "more than one TITLE")>
-    <InlineData("Rule13", "href=""/about.html""", "href=""""", "1 link(s) have an empty HREF.")>
-    <InlineData("Rule16", "</table>", "", "TABLE start and end tags do not match up.")>
-    <InlineData("Rule17", "<table>", "<table id=""top"">", "The ID ""top"" is used more than once.")>
-    <InlineData("Rule29", "<!-- note -->", "<!-- note", "A comment is opened and never closed")>
-    Public Sub ErrorRulesFileErrors(ByVal rule As String, ByVal clean As String, ByVal broken As String, ByVal finding As String)
+    <InlineData("Error", "Rule01", "<title>Shop</title>", "", "The page has no TITLE element.")>
+    <InlineData("Error", "Rule04", "<body id=""top"">", "", "The page has no BODY element.")>
+    <InlineData("Error", "Rule06", "<head>", "", "The page has no HEAD element.")>
+    <InlineData("Error", "Rule07", "<title>Shop</title>", "<title> </title>", "The page's TITLE is empty.")>
+    <InlineData("Error", "Rule08", "<title>Shop</title>", "<title>Shop</title><title>Again</title>", "The page has more than one TITLE element.")>
+    <InlineData("Error", "Rule13", "href=""/about.html""", "href=""""", "1 link(s) have an empty HREF.")>
+    <InlineData("Error", "Rule16", "</table>", "", "TABLE start and end tags do not match up.")>
+    <InlineData("Error", "Rule17", "<table>", "<table id=""top"">", "The ID ""top"" is used more than once.")>
+    <InlineData("Error", "Rule29", "<!-- note -->", "<!-- note", "A comment is opened and never closed")>
+    <InlineData("Warning", "Rule02", "<!DOCTYPE html>", "", "The page does not declare a DOCTYPE.")>
+    <InlineData("Warning", "Rule03", " alt=""A""", "", "1 image(s) have no ALT text.")>
+    <InlineData("Warning", "Rule11", "<meta charset=""utf-8"">", "", "The page does not declare its character set.")>
+    <InlineData("Warning", "Rule12", "<table>", "<center><font size=2>Hi</font></center><table>", "2 deprecated tag(s)")>
+    <InlineData("Warning", "Rule20", "<form action=""/find"">", "<form>", "1 FORM(s) have no ACTION.")>
+    <InlineData("Warning", "Rule28", " title=""Map""", "", "1 FRAME or IFRAME element(s) have no TITLE.")>
+    <InlineData("Recommendation", "Rule10", "<meta name=""description"" content=""Shop"">", "", "Add a META description for search engines.")>
+    <InlineData("Recommendation", "Rule14", "href=""/about.html""", "href=""javascript:go()""", "1 link(s) need JavaScript")>
+    <InlineData("Recommendation", "Rule18", " width=""10"" height=""10""", "", "1 image(s) give no WIDTH and HEIGHT")>
+    <InlineData("Recommendation", "Rule19", "<table>", "<table style=""color:red"">", "1 element(s) carry inline STYLE")>
+    <InlineData("Recommendation", "Rule22", "About us", "click here", "1 link(s) say ""click here""")>
+    <InlineData("Recommendation", "Rule24", " lang=""en""", "", "Give the page's language in the HTML element's LANG attribute.")>
+    Public Sub EachRuleFilesItsFinding(ByVal kind As String, ByVal rule As String, ByVal clean As String, ByVal broken As String, ByVal finding As String)
         Dim doctor As HTMLDoctor = Examine(CleanPage.Replace(clean, broken), rule)
-        Assert.Contains("Error : ", doctor.Errors)
-        Assert.Contains(finding, doctor.Errors)
-    End Sub
-
-    <Theory>
-    <InlineData("Rule02", "<!DOCTYPE html>", "", "does not declare a DOCTYPE")>
-    <InlineData("Rule03", " alt=""A""", "", "1 image(s) have no ALT text.")>
-    <InlineData("Rule11", "<meta charset=""utf-8"">", "", "does not declare its character set")>
-    <InlineData("Rule12", "<table>", "<center><font size=2>Hi</font></center><table>", "2 deprecated tag(s)")>
-    <InlineData("Rule20", "<form action=""/find"">", "<form>", "1 FORM(s) have no ACTION.")>
-    <InlineData("Rule28", " title=""Map""", "", "1 FRAME or IFRAME element(s) have no TITLE.")>
-    Public Sub WarningRulesFileWarnings(ByVal rule As String, ByVal clean As String, ByVal broken As String, ByVal finding As String)
-        Dim doctor As HTMLDoctor = Examine(CleanPage.Replace(clean, broken), rule)
-        Assert.Contains("Warning : ", doctor.Warnings)
-        Assert.Contains(finding, doctor.Warnings)
-    End Sub
-
-    <Theory>
-    <InlineData("Rule10", "<meta name=""description"" content=""Shop"">", "", "META description")>
-    <InlineData("Rule14", "href=""/about.html""", "href=""javascript:go()""", "1 link(s) need JavaScript")>
-    <InlineData("Rule18", " width=""10"" height=""10""", "", "1 image(s) give no WIDTH and HEIGHT")>
-    <InlineData("Rule19", "<table>", "<table style=""color:red"">", "1 element(s) carry inline STYLE")>
-    <InlineData("Rule22", "About us", "click here", "say ""click here""")>
-    <InlineData("Rule24", " lang=""en""", "", "LANG attribute")>
-    Public Sub RecommendationRulesFileRecommendations(ByVal rule As String, ByVal clean As String, ByVal broken As String, ByVal finding As String)
-        Dim doctor As HTMLDoctor = Examine(CleanPage.Replace(clean, broken), rule)
-        Assert.Contains("Recommendation : ", doctor.Recommendations)
-        Assert.Contains(finding, doctor.Recommendations)
+        Dim filed As String = CStr(Member(doctor, kind & "s"))
+        Assert.Contains(kind & " : " & finding, filed)
+        Assert.Equal(filed, doctor.Errors & doctor.Warnings & doctor.Recommendations)
     End Sub
 
     <Fact>
