@@ -85,6 +85,7 @@ Public Class Scanner_v1
         Catch wex As WebException When TypeOf wex.Response Is HttpWebResponse
             Dim objResponse As HttpWebResponse = CType(wex.Response, HttpWebResponse)
             If optionScanBrokenLinks Then BrokenStatus = "Broken link : " & CInt(objResponse.StatusCode) & " " & objResponse.StatusDescription
+            objResponse.Close()
         Catch ex As Exception
             If optionScanBrokenLinks Then BrokenStatus = "Broken link : " & ex.Message
         End Try
