@@ -2258,10 +2258,11 @@ Public Class Form1
     End Sub
 
     Private Sub MenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem6.Click
-        ' Restoring always maximizes, ignoring the saved size.
+        ' Restoring always maximizes, ignoring the saved size. The window is shown first: Mono
+        ' cannot restore a hidden, minimized window by changing its state.
+        Me.Show()
         WindowState = FormWindowState.Maximized
         Activate()
-        Me.Show()
     End Sub
 
     Private Sub MenuItem13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem13.Click
@@ -2293,9 +2294,9 @@ Public Class Form1
     End Sub
 
     Private Sub NotifyIcon1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles NotifyIcon1.DoubleClick
+        Me.Show()
         WindowState = FormWindowState.Maximized
         Activate()
-        Me.Show()
 
     End Sub
 
