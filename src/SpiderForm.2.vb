@@ -533,7 +533,7 @@ Partial Public Class SpiderForm
         HLDictionaryMatch(i) = Worker.HLMatch
         GamblDictionaryMatch(i) = Worker.CasinoMatch
         UserDictionaryMatch(i) = Worker.UserMatch
-        If m_optionScanBrokenLinks Then LinkStatus(i) = Worker.BrokenStatus
+        LinkStatus(i) = Worker.BrokenStatus    'the worker notes a broken link only when m_optionScanBrokenLinks is on
         If m_optionScanCryptoRedirect And Worker.RedirectStatus <> "" Then LinkStatus(i) = Worker.RedirectStatus
         If LinkStatus(i) <> "" Then m_BrokenNum = m_BrokenNum + 1
         If (Worker.OACMatch & Worker.HLMatch & Worker.CasinoMatch & Worker.UserMatch) <> "" Then m_MatchNum = m_MatchNum + 1
@@ -556,11 +556,11 @@ Partial Public Class SpiderForm
 
     ' show the counters and progress bars, and let the window answer
     Private Sub ShowProgress()
-        Dim i, iSpiderLeft, iExternalLeft, iDone As Integer
+        Dim i, iSpiderLeft, iExternalLeft As Integer
+        Dim iDone As Integer = m_InternalScanNum + m_ExternalScanNum
         For i = 0 To URL.Count - 1
             If Spidered(i) = False Then iSpiderLeft = iSpiderLeft + 1
             If UrlType(i) = 2 And Scanned(i) = False Then iExternalLeft = iExternalLeft + 1
-            If Scanned(i) Then iDone = iDone + 1
         Next
         InternalLinksLabel.Text = CStr(m_iInternalCount)
         ExternalLinksLabel.Text = CStr(m_iExternalCount)
