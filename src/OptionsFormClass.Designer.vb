@@ -387,7 +387,6 @@ Partial Class OptionsForm
         Me.UpDownExternal.Name = "UpDownExternal"
         Me.UpDownExternal.Size = New System.Drawing.Size(56, 22)
         Me.UpDownExternal.TabIndex = 4
-        Me.UpDownExternal.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.UpDownExternal.Value = New Decimal(New Integer() {25, 0, 0, 0})
         '
         'Label3
@@ -407,7 +406,6 @@ Partial Class OptionsForm
         Me.UpDnSpider.Name = "UpDnSpider"
         Me.UpDnSpider.Size = New System.Drawing.Size(56, 22)
         Me.UpDnSpider.TabIndex = 3
-        Me.UpDnSpider.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.UpDnSpider.Value = New Decimal(New Integer() {200, 0, 0, 0})
         '
         'Label2
@@ -427,7 +425,6 @@ Partial Class OptionsForm
         Me.UpDnTimeOut.Name = "UpDnTimeOut"
         Me.UpDnTimeOut.Size = New System.Drawing.Size(56, 22)
         Me.UpDnTimeOut.TabIndex = 2
-        Me.UpDnTimeOut.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.UpDnTimeOut.Value = New Decimal(New Integer() {30, 0, 0, 0})
         '
         'Label1
@@ -447,7 +444,6 @@ Partial Class OptionsForm
         Me.UpDnThreadNum.Name = "UpDnThreadNum"
         Me.UpDnThreadNum.Size = New System.Drawing.Size(56, 22)
         Me.UpDnThreadNum.TabIndex = 1
-        Me.UpDnThreadNum.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.UpDnThreadNum.Value = New Decimal(New Integer() {20, 0, 0, 0})
         '
         'TabPage4

@@ -99,4 +99,18 @@ Public Class Form1Tests
         main.Dispose()
     End Sub
 
+    <Fact>
+    Public Sub SecondStartEndsAtOnceAndLeavesTheFirstRunning()
+        Dim exe As String = Path.Combine(ProgramFolder(), "JalteVo.exe")
+        Dim first As Process = Process.Start(New ProcessStartInfo("mono", """" & exe & """") With {.UseShellExecute = False, .WorkingDirectory = ProgramFolder()})
+        Try
+            Threading.Thread.Sleep(8000)
+            Dim second As Process = Process.Start(New ProcessStartInfo("mono", """" & exe & """") With {.UseShellExecute = False, .WorkingDirectory = ProgramFolder()})
+            Assert.True(second.WaitForExit(10000))
+            Assert.False(first.HasExited)
+        Finally
+            If Not first.HasExited Then first.Kill()
+        End Try
+    End Sub
+
 End Class
