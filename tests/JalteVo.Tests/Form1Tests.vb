@@ -101,11 +101,11 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub SecondStartEndsAtOnceAndLeavesTheFirstRunning()
-        Dim exe As String = Path.Combine(ProgramFolder(), "JalteVo.exe")
-        Dim first As Process = Process.Start(New ProcessStartInfo("mono", """" & exe & """") With {.UseShellExecute = False, .WorkingDirectory = ProgramFolder()})
+        Dim start As New ProcessStartInfo("mono", """" & Path.Combine(ProgramFolder(), "JalteVo.exe") & """") With {.UseShellExecute = False, .WorkingDirectory = ProgramFolder()}
+        Dim first As Process = Process.Start(start)
         Try
             Threading.Thread.Sleep(8000)
-            Dim second As Process = Process.Start(New ProcessStartInfo("mono", """" & exe & """") With {.UseShellExecute = False, .WorkingDirectory = ProgramFolder()})
+            Dim second As Process = Process.Start(start)
             Assert.True(second.WaitForExit(10000))
             Assert.False(first.HasExited)
         Finally
