@@ -788,10 +788,8 @@ Public Class Form1
         End If
 
 
-        ' If CU_StartupKey is Nothing, the first Close throws and the catch skips closing
-        ' CU_MainKey as well.
         Try
-            CU_StartupKey.Close()
+            If Not CU_StartupKey Is Nothing Then CU_StartupKey.Close()
             CU_MainKey.Close()
         Catch Ex As Exception
             Msg = Ex.Message
@@ -1795,7 +1793,7 @@ Public Class Form1
         If (optionScheduler = 0) Then
             'Turn off AutoScanning mode:
             Text = " JalteVo Lite 1.6.1"
-            Timer1.Interval = 2000000000
+            ScheduleTimer.Interval = 2000000000
             ScheduleTimer.Enabled = False
         End If
 
@@ -2305,7 +2303,7 @@ Public Class Form1
 #Region "Browser Events"
 
     Private Sub AxWebBrowser1_BeforeNavigate2(ByVal sender As Object, ByVal e As AxSHDocVw.DWebBrowserEvents2_BeforeNavigate2Event) Handles AxWebBrowser1.BeforeNavigate2
-        StatusBar1.Text = "Navigating to " & AxWebBrowser1.LocationURL
+        StatusBar1.Text = "Navigating to " & e.uRL
     End Sub
 
 #End Region
@@ -2452,9 +2450,9 @@ Public Class Form1
 
             Do
                 data_line = LineInput(file_num1)
-                If EOF(file_num1) Then Exit Do
                 ' Lines are appended without any separator between them.
                 out_line = out_line + data_line
+                If EOF(file_num1) Then Exit Do
             Loop While EOF(file_num1) = False
 
             encrypted_line_b = EncryptWithVignere(out_line, inputOString)
@@ -2483,9 +2481,9 @@ Public Class Form1
             out_line = "6|July 3, 2003|"
 
             Do
-                data_line = LineInput(file_num1)
-                If EOF(file_num3) Then Exit Do
+                data_line = LineInput(file_num3)
                 out_line = out_line + data_line
+                If EOF(file_num3) Then Exit Do
             Loop While EOF(file_num3) = False
 
             encrypted_line_b = EncryptWithVignere(out_line, inputOString)
@@ -2514,8 +2512,8 @@ Public Class Form1
 
             Do
                 data_line = LineInput(output_file_num1)
-                If EOF(output_file_num1) Then Exit Do
                 out_line = out_line + data_line
+                If EOF(output_file_num1) Then Exit Do
             Loop While EOF(output_file_num1) = False
 
             encrypted_line_b = EncryptWithVignere(out_line, inputOString)

@@ -559,7 +559,7 @@ Partial Public Class SpiderForm
         Dim i, iSpiderLeft, iExternalLeft As Integer
         Dim iDone As Integer = m_InternalScanNum + m_ExternalScanNum
         For i = 0 To URL.Count - 1
-            If Spidered(i) = False Then iSpiderLeft = iSpiderLeft + 1
+            If Spidered(i) = False And Not IsExcluded(URL(i)) Then iSpiderLeft = iSpiderLeft + 1
             If UrlType(i) = 2 And Scanned(i) = False Then iExternalLeft = iExternalLeft + 1
         Next
         InternalLinksLabel.Text = CStr(m_iInternalCount)

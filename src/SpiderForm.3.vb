@@ -50,12 +50,12 @@ Partial Public Class SpiderForm
             strHTML = srHTML.ReadToEnd()
             objResponse.Close()
             m_WebString = strHTML.ToString
-            ' This captures an href value up to whitespace, '>' or a double quote. The lookahead
-            ' skips '#', mailto, news, location. and javascript values, and any href whose
-            ' remaining text on that line contains css, ico or this.
-            strRegEX = "(?:[Hh][Rr][Ee][Ff]\s*=)(?:[\s""']*)(?!#|[Mm][Aa][Ii][Ll][Tt][Oo]|[Nn][Ee][Ww][Ss]|[Ll][Oo][Cc][Aa][Tt][Ii][Oo][Nn].|[Jj][Aa][Vv][Aa][Ss][Cc][Rr][Ii][Pp][Tt]|.*css|.*ico|.*this\.)(.*?)(?:[\s>""])"
+            ' This captures an href value up to whitespace, '>' or a quote. The lookahead skips
+            ' '#', mailto, news, location. and javascript values, and any href value that contains
+            ' css, ico or this.
+            strRegEX = "(?:[Hh][Rr][Ee][Ff]\s*=)(?:[\s""']*)(?!#|[Mm][Aa][Ii][Ll][Tt][Oo]|[Nn][Ee][Ww][Ss]|[Ll][Oo][Cc][Aa][Tt][Ii][Oo][Nn].|[Jj][Aa][Vv][Aa][Ss][Cc][Rr][Ii][Pp][Tt]|[^\s>""']*css|[^\s>""']*ico|[^\s>""']*this\.)(.*?)(?:[\s>""'])"
             ' There is no word boundary before "frame", so iframe src attributes match as well.
-            strRegEXImage = "(?:[fF][rR][aA][mM][eE]\s*[sS][rR][cC]\s*=)(?:[\s""']*)(.*?)(?:[\s>""])"
+            strRegEXImage = "(?:[fF][rR][aA][mM][eE]\s*[sS][rR][cC]\s*=)(?:[\s""']*)(.*?)(?:[\s>""'])"
             reIMG = New Regex(strRegEX, RegexOptions.Compiled Or RegexOptions.IgnoreCase)
             reHREF = New Regex(strRegEXImage, RegexOptions.Compiled Or RegexOptions.IgnoreCase)
 
@@ -147,6 +147,7 @@ Partial Public Class SpiderForm
                 gtm = gtm.NextMatch()
                 Application.DoEvents()
             End While
+            Spider = True
 
         Catch wex As WebException
             ' Any exception ends processing of this page, but links already recorded stay in the
@@ -169,9 +170,9 @@ Partial Public Class SpiderForm
         Dim sFinal As String = ""
         Dim iCount As Integer
 
-        strRegEx = "(\w+@[a-zA-Z_]+?\.[a-zA-Z]{2,3})"
+        strRegEx = "(\w+@(?:[a-zA-Z0-9_-]+\.)+[a-zA-Z]{2,})"
 
-        'Additional characters are allowed in the email addresses [-_.', but have not been included due to possible false harvesting
+        'Additional characters are allowed before the @ [-_.', but have not been included there due to possible false harvesting
         reEmail = New Regex(strRegEx, RegexOptions.IgnoreCase)
 
         ' Slots 1 to 5 of sEmail are written, so the array must already have an upper bound of at
@@ -219,9 +220,9 @@ Partial Public Class SpiderForm
         Dim Temp As Integer
         Dim RootDomain As String
 
-        i = InStr(1, sInput, "http://", CompareMethod.Text)
+        i = InStr(1, sInput, "://", CompareMethod.Text)
         If i > 0 Then
-            i = i + 7
+            i = i + 3
         Else
             GetRoot = ""
             'Error, bad input

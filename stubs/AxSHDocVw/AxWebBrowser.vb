@@ -22,6 +22,11 @@ End Namespace
 Namespace AxSHDocVw
 
     Public Class DWebBrowserEvents2_BeforeNavigate2Event
+        Public uRL As Object
+
+        Public Sub New(ByVal uRL As Object)
+            Me.uRL = uRL
+        End Sub
     End Class
 
     Public Class DWebBrowserEvents2_DocumentCompleteEvent
@@ -81,7 +86,7 @@ Namespace AxSHDocVw
         End Sub
 
         Private Overloads Sub Show(ByVal address As String)
-            RaiseEvent BeforeNavigate2(Me, New DWebBrowserEvents2_BeforeNavigate2Event)
+            RaiseEvent BeforeNavigate2(Me, New DWebBrowserEvents2_BeforeNavigate2Event(address))
             m_Location = address
             Dim localPath As String = address
             If address.StartsWith("file:", StringComparison.OrdinalIgnoreCase) Then localPath = New Uri(address).LocalPath

@@ -55,6 +55,37 @@ Public Class ScanTests
     End Sub
 
     <Fact>
+    Public Sub LinksInSingleQuotesOrBeforeAStylesheetOrIconOnTheSameLineAreFollowed()
+        ClearOptions()
+        Using site As New TestSite
+            site.Pages("/") = "<html><head><title>Home</title></head><body><a href='/about.html'>About</a> <a href=""/shop.html"">Shop</a> <link rel=""stylesheet"" href=""/site.css""></body></html>"
+            Dim main As Form1 = StartMain()
+            Dim report As String = ScanNow(main, site.Url)
+            main.Dispose()
+
+            Assert.Contains("Matched Keyword List : casino  poker  ", report)
+            Assert.DoesNotContain("Broken link", report)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AnHttpsAddressGivesItsHostAsTheRootDomain()
+        Dim scan As New SpiderForm
+        Assert.Equal("www.company.example", CallPrivate(scan, "GetRoot", "https://www.company.example/shop.html"))
+        scan.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub ScrapedEmailAddressesKeepSubdomainsHyphensDigitsAndLongTopLevelDomains()
+        Dim scan As New SpiderForm
+        CallPrivate(scan, "ScrapeEmails", 0, "Write to sales@mail.shop-2.example.info or 'info@company.example'.")
+        Dim found() As String = CType(Member(scan, "sEmail"), String())
+        scan.Dispose()
+        Assert.Equal("sales@mail.shop-2.example.info", found(1))
+        Assert.Equal("info@company.example", found(2))
+    End Sub
+
+    <Fact>
     Public Sub StopScanKeepsWhatWasFoundInTheReport()
         ClearOptions()
         Using site As New TestSite
