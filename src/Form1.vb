@@ -1555,7 +1555,7 @@ Public Class Form1
                 .Filter = "HTML Files|*.html|HTM Files|*.htm|All Files|*.*"
                 .InitialDirectory = filepattern
                 .Multiselect = False
-                .ShowDialog()
+                If .ShowDialog() <> DialogResult.OK Then Exit Sub
                 strOpenFile = .FileName
                 If Len(strOpenFile) = 0 Then Exit Sub
                 StatusBar1.Text = "Please Wait. Navigating to Selected File."

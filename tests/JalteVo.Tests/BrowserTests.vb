@@ -58,7 +58,7 @@ Public Class BrowserTests
     End Sub
 
     <Fact>
-    Public Sub OpenReportShowsTheChosenFile()
+    Public Sub OpenReportShowsTheChosenFileAndCancelKeepsThePage()
         Dim main As Form1 = StartMain()
         Dim report As String = Path.Combine(ProgramFolder(), "Reports", "chosen.html")
         File.WriteAllText(report, "<html><body>Chosen report</body></html>")
@@ -72,6 +72,13 @@ Public Class BrowserTests
                    End Sub)
         Assert.Equal(report, Browser(main).LocationURL)
         Assert.Contains("Chosen report", Browser(main).Text)
+        Click(main, "mnuHelp")
+        WhileModal(Sub() Click(main, "mnuOpenReport"),
+                   Sub(f)
+                       If TypeOf f Is Form1 Then Exit Sub
+                       CType(AllControls(f).First(Function(c) TypeOf c Is Button AndAlso c.Text.Replace("&", "") = "Cancel"), Button).PerformClick()
+                   End Sub)
+        Assert.Equal(Member(main, "optionHelpPath") & "help.html", Browser(main).LocationURL)
         main.Dispose()
     End Sub
 
