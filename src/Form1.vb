@@ -1289,7 +1289,7 @@ Public Class Form1
 
         Dim ScanForm As New SpiderForm
 
-        Dim lp_XP As String
+        Dim CU_StartHK As String
 
         Dim ScanResult As String
 
@@ -1307,8 +1307,8 @@ Public Class Form1
             ' A missing key or value gives "", and then the prompt appears even on a scheduled
             ' run.
             Try
-                lp_XP = "Software\\JalteVo\\Startup"
-                regKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(lp_XP, False)
+                CU_StartHK = "Software\\JalteVo\\Startup"
+                regKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(CU_StartHK, False)
                 strScanURL = regKey.GetValue("DemoModeURL", "")
                 regKey.Close()
             Catch
@@ -1379,8 +1379,8 @@ Public Class Form1
                 ' does not exist, regKey is Nothing, the catch swallows the error, and the scan
                 ' goes ahead without storing the URL.
                 Try
-                    lp_XP = "Software\\JalteVo\\Startup"
-                    regKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(lp_XP, True)
+                    CU_StartHK = "Software\\JalteVo\\Startup"
+                    regKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(CU_StartHK, True)
                     regKey.SetValue("DemoModeURL", strScanURL)
                     regKey.Close()
                 Catch
@@ -1613,7 +1613,7 @@ Public Class Form1
         tmpForm.optionScanHL = optionScanHL
 
         tmpForm.optionScanCasino = optionScanCasino
-        tmpForm.optionScanX = optionScanUser
+        tmpForm.optionScanUser = optionScanUser
         tmpForm.optionScanBrokenLinks = optionScanBrokenLinks
         tmpForm.optionCryptoRedirect = optionCryptoRedirect
         tmpForm.optionScanHiddenLinks = optionScanHiddenLinks
@@ -1692,7 +1692,7 @@ Public Class Form1
         optionScanHL = tmpForm.optionScanHL
 
         optionScanCasino = tmpForm.optionScanCasino
-        optionScanUser = tmpForm.optionScanX
+        optionScanUser = tmpForm.optionScanUser
         optionScanBrokenLinks = tmpForm.optionScanBrokenLinks
         optionCryptoRedirect = tmpForm.optionCryptoRedirect
         optionScanHiddenLinks = tmpForm.optionScanHiddenLinks

@@ -495,9 +495,9 @@ Public Class OptionsForm
     ''' <summary>
     ''' Backs m_optionScanUser, the CheckBoxUser setting.
     ''' </summary>
-    Public Property optionScanX() As Boolean
+    Public Property optionScanUser() As Boolean
         Get
-            optionScanX = m_optionScanUser
+            optionScanUser = m_optionScanUser
         End Get
         Set(ByVal Value As Boolean)
             m_optionScanUser = Value

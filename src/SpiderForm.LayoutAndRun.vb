@@ -11,7 +11,7 @@ Partial Public Class SpiderForm
         Me.InternalLinksLabel = New System.Windows.Forms.Label
         Me.ExternalLinksLabel = New System.Windows.Forms.Label
         Me.Message1 = New System.Windows.Forms.Label
-        Me.m_iTotalLinksLabel = New System.Windows.Forms.Label
+        Me.TotalLinksLabel = New System.Windows.Forms.Label
         Me.Timer1 = New System.Windows.Forms.Timer(Me.components)
         Me.Label4 = New System.Windows.Forms.Label
         Me.Label3 = New System.Windows.Forms.Label
@@ -78,14 +78,14 @@ Partial Public Class SpiderForm
         Me.Message1.Size = New System.Drawing.Size(632, 36)
         Me.Message1.TabIndex = 2
         '
-        'm_iTotalLinksLabel
+        'TotalLinksLabel
         '
-        Me.m_iTotalLinksLabel.Location = New System.Drawing.Point(12, 104)
-        Me.m_iTotalLinksLabel.Name = "m_iTotalLinksLabel"
-        Me.m_iTotalLinksLabel.Size = New System.Drawing.Size(40, 16)
-        Me.m_iTotalLinksLabel.TabIndex = 3
-        Me.m_iTotalLinksLabel.Text = "0"
-        Me.m_iTotalLinksLabel.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.TotalLinksLabel.Location = New System.Drawing.Point(12, 104)
+        Me.TotalLinksLabel.Name = "TotalLinksLabel"
+        Me.TotalLinksLabel.Size = New System.Drawing.Size(40, 16)
+        Me.TotalLinksLabel.TabIndex = 3
+        Me.TotalLinksLabel.Text = "0"
+        Me.TotalLinksLabel.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'Label4
         '
@@ -225,7 +225,7 @@ Partial Public Class SpiderForm
         '
         'GroupBox1
         '
-        Me.GroupBox1.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox5, Me.Label3, Me.Label4, Me.Label5, Me.InternalLinksLabel, Me.ExternalLinksLabel, Me.m_iTotalLinksLabel})
+        Me.GroupBox1.Controls.AddRange(New System.Windows.Forms.Control() {Me.GroupBox5, Me.Label3, Me.Label4, Me.Label5, Me.InternalLinksLabel, Me.ExternalLinksLabel, Me.TotalLinksLabel})
         Me.GroupBox1.Location = New System.Drawing.Point(8, 68)
         Me.GroupBox1.Name = "GroupBox1"
         Me.GroupBox1.Size = New System.Drawing.Size(224, 152)
@@ -564,7 +564,7 @@ Partial Public Class SpiderForm
         Next
         InternalLinksLabel.Text = CStr(m_iInternalCount)
         ExternalLinksLabel.Text = CStr(m_iExternalCount)
-        m_iTotalLinksLabel.Text = CStr(URL.Count)
+        TotalLinksLabel.Text = CStr(URL.Count)
         InternalScanNumLabel.Text = CStr(m_InternalScanNum)
         ExternalScanNumLabel.Text = CStr(m_ExternalScanNum)
         TotalScannedLabel.Text = CStr(iDone)

@@ -8,7 +8,7 @@ Partial Public Class SpiderForm
 
     Private Sub ReportWriter2(ByVal inpURL As String)
 
-        Dim FailedtoUpdate As Boolean
+        Dim FormUpdated As Boolean
         Dim myFile As Integer
         myFile = FreeFile()
         Dim LastIndex As Integer = URL.Count - 1
@@ -124,7 +124,7 @@ Partial Public Class SpiderForm
         Print(myFile, "<tr><td bgcolor=#0099CC align=left><font face=verdana size=2 color=#000000>Offending URL</td><td bgcolor=#0099CC align=left><font face=verdana size=2 color=#000000>Found On Page</td></tr>")
         Print(myFile, vbCrLf)
         MatchCount = 0
-        Dim TempLine, AlternatePrint, Parentage, tmpKeywords As String
+        Dim TempLine, AlternatePrint, BlockedDomain, tmpKeywords As String
         Dim wordCount As Integer
         Dim c As Integer
         For i = 0 To LastIndex
@@ -324,7 +324,7 @@ Partial Public Class SpiderForm
         Dim tmpMessage1, tmpMessage2 As MailMessage
         tmpMessage1 = New MailMessage
         tmpMessage2 = New MailMessage
-        FailedtoUpdate = FormUpdater("Attempting to Send Email")
+        FormUpdated = FormUpdater("Attempting to Send Email")
 
         tmpMessage1.BodyFormat = MailFormat.Text
         tmpMessage2.BodyFormat = MailFormat.Text
@@ -376,20 +376,20 @@ Partial Public Class SpiderForm
             m_SMTPServer = Trim(m_SMTPServer)
             If m_SMTPServer <> "" Then SmtpMail.SmtpServer = m_SMTPServer ' if none is set in Tools/Options, send directly to recipient's SMTP (as long as it exists and can be accessed, then.)
             If m_Address2 = "owner@isp.example" Then Exit Sub
-            Parentage = "vendor-shop.example"
-            If InStr(1, m_Address2, Parentage, CompareMethod.Text) > 0 Then Exit Sub
-            Parentage = "vendor-home.example"
-            If InStr(1, m_Address2, Parentage, CompareMethod.Text) > 0 Then Exit Sub
+            BlockedDomain = "vendor-shop.example"
+            If InStr(1, m_Address2, BlockedDomain, CompareMethod.Text) > 0 Then Exit Sub
+            BlockedDomain = "vendor-home.example"
+            If InStr(1, m_Address2, BlockedDomain, CompareMethod.Text) > 0 Then Exit Sub
             If m_Address3 = "owner@isp.example" Then Exit Sub
-            Parentage = "vendor-shop.example"
-            If InStr(1, m_Address3, Parentage, CompareMethod.Text) > 0 Then Exit Sub
-            Parentage = "vendor-home.example"
-            If InStr(1, m_Address3, Parentage, CompareMethod.Text) > 0 Then Exit Sub
+            BlockedDomain = "vendor-shop.example"
+            If InStr(1, m_Address3, BlockedDomain, CompareMethod.Text) > 0 Then Exit Sub
+            BlockedDomain = "vendor-home.example"
+            If InStr(1, m_Address3, BlockedDomain, CompareMethod.Text) > 0 Then Exit Sub
             If m_Address4 = "owner@isp.example" Then Exit Sub
-            Parentage = "vendor-shop.example"
-            If InStr(1, m_Address4, Parentage, CompareMethod.Text) > 0 Then Exit Sub
-            Parentage = "vendor-home.example"
-            If InStr(1, m_Address4, Parentage, CompareMethod.Text) > 0 Then Exit Sub
+            BlockedDomain = "vendor-shop.example"
+            If InStr(1, m_Address4, BlockedDomain, CompareMethod.Text) > 0 Then Exit Sub
+            BlockedDomain = "vendor-home.example"
+            If InStr(1, m_Address4, BlockedDomain, CompareMethod.Text) > 0 Then Exit Sub
 
             If m_Address2 <> "" Then SmtpMail.Send(tmpMessage1)
             If m_Address4 <> "" Then SmtpMail.Send(tmpMessage2)

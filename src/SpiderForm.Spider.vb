@@ -56,8 +56,8 @@ Partial Public Class SpiderForm
             strRegEX = "(?:[Hh][Rr][Ee][Ff]\s*=)(?:[\s""']*)(?!#|[Mm][Aa][Ii][Ll][Tt][Oo]|[Nn][Ee][Ww][Ss]|[Ll][Oo][Cc][Aa][Tt][Ii][Oo][Nn].|[Jj][Aa][Vv][Aa][Ss][Cc][Rr][Ii][Pp][Tt]|[^\s>""']*css|[^\s>""']*ico|[^\s>""']*this\.)(.*?)(?:[\s>""'])"
             ' There is no word boundary before "frame", so iframe src attributes match as well.
             strRegEXImage = "(?:[fF][rR][aA][mM][eE]\s*[sS][rR][cC]\s*=)(?:[\s""']*)(.*?)(?:[\s>""'])"
-            reIMG = New Regex(strRegEX, RegexOptions.Compiled Or RegexOptions.IgnoreCase)
-            reHREF = New Regex(strRegEXImage, RegexOptions.Compiled Or RegexOptions.IgnoreCase)
+            reHREF = New Regex(strRegEX, RegexOptions.Compiled Or RegexOptions.IgnoreCase)
+            reIMG = New Regex(strRegEXImage, RegexOptions.Compiled Or RegexOptions.IgnoreCase)
 
             ' Trim strips single quotes only at the very start and end of the page, not inside it.
             tm = Regex.Match(strHTML.Trim("'"c), strRegEX)

@@ -76,7 +76,7 @@ Partial Public Class SpiderForm
     Friend WithEvents InternalLinksLabel As System.Windows.Forms.Label
     Friend WithEvents Label8 As System.Windows.Forms.Label
     Friend WithEvents ExternalLinksLabel As System.Windows.Forms.Label
-    Friend WithEvents m_iTotalLinksLabel As System.Windows.Forms.Label
+    Friend WithEvents TotalLinksLabel As System.Windows.Forms.Label
     Friend WithEvents Label10 As System.Windows.Forms.Label
     Friend WithEvents BrokenLabel As System.Windows.Forms.Label
     Friend WithEvents ButtonClose As System.Windows.Forms.Button
