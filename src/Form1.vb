@@ -213,7 +213,7 @@ Public Class Form1
         StatusBar1.Text = "Please Wait. Navigating to the Help File."
 
         Try
-            AxWebBrowser1.Navigate2(navigating_help.ToString)
+            AxWebBrowser1.Navigate2(navigating_help)
         Catch
             AxWebBrowser1.Stop()
             StatusBar1.Text = "Navigation Failed"
@@ -1507,7 +1507,7 @@ Public Class Form1
         ' path does.
         ScanResult = optionReportPath + optionReportName
         Try
-            AxWebBrowser1.Navigate2(ScanResult.ToString)
+            AxWebBrowser1.Navigate2(ScanResult)
         Catch
             AxWebBrowser1.Stop()
 
@@ -1542,15 +1542,11 @@ Public Class Form1
 #Region "Open Report Function"
 
     Private Sub OpenReport()
-        Dim MyFileDialog As New OpenFileDialog
-
         Dim strOpenFile As String
-        Dim strFilter As String
 
         Dim filepattern As String = optionReportPath
         With OpenFileDialog1
             If .CheckPathExists = True Then
-                strFilter = "html"
                 .DefaultExt = "*.html"
                 .Filter = "HTML Files|*.html|HTM Files|*.htm|All Files|*.*"
                 .InitialDirectory = filepattern
@@ -1560,7 +1556,7 @@ Public Class Form1
                 If Len(strOpenFile) = 0 Then Exit Sub
                 StatusBar1.Text = "Please Wait. Navigating to Selected File."
                 Try
-                    AxWebBrowser1.Navigate2(strOpenFile.ToString)
+                    AxWebBrowser1.Navigate2(strOpenFile)
                 Catch
                     StatusBar1.Text = "Navigation Failed"
                 End Try
@@ -1585,7 +1581,7 @@ Public Class Form1
         StatusBar1.Text = "Please Wait. Navigating to Help File."
 
         Try
-            AxWebBrowser1.Navigate2(strHelpFileName.ToString)
+            AxWebBrowser1.Navigate2(strHelpFileName)
         Catch
             AxWebBrowser1.Stop()
             StatusBar1.Text = "Navigation Failed."
@@ -1844,7 +1840,7 @@ Public Class Form1
         Try
             Dim currentTarget As String
             currentTarget = AxWebBrowser1.LocationURL
-            AxWebBrowser1.Navigate2(currentTarget.ToString)
+            AxWebBrowser1.Navigate2(currentTarget)
         Catch
             AxWebBrowser1.Stop()
             StatusBar1.Text = "Refresh Failed"
@@ -1857,7 +1853,7 @@ Public Class Form1
         homepage = optionHomeURLPath
         StatusBar1.Text = "Please Wait. Navigating to Home Page."
         Try
-            AxWebBrowser1.Navigate2(homepage.ToString)
+            AxWebBrowser1.Navigate2(homepage)
         Catch
             AxWebBrowser1.Stop()
             StatusBar1.Text = "Navigation Failed"
@@ -1876,7 +1872,7 @@ Public Class Form1
         JalteVo = m_JalteVo
         StatusBar1.Text = "Please Wait. Navigating to JalteVo Home Page."
         Try
-            AxWebBrowser1.Navigate2(JalteVo.ToString)
+            AxWebBrowser1.Navigate2(JalteVo)
         Catch
             AxWebBrowser1.Stop()
             StatusBar1.Text = "Navigation Failed"
@@ -1963,7 +1959,7 @@ Public Class Form1
         JalteVo = m_JalteVo
         StatusBar1.Text = "Please Wait. Navigating to JalteVo Home Page."
         Try
-            AxWebBrowser1.Navigate2(JalteVo.ToString)
+            AxWebBrowser1.Navigate2(JalteVo)
         Catch
             AxWebBrowser1.Stop()
             StatusBar1.Text = "Navigation Failed"
@@ -1978,7 +1974,7 @@ Public Class Form1
         StatusBar1.Text = "Please Wait. Navigating to Help File."
 
         Try
-            AxWebBrowser1.Navigate2(strHelpFileName.ToString)
+            AxWebBrowser1.Navigate2(strHelpFileName)
 
         Catch
             AxWebBrowser1.Stop()
@@ -2033,7 +2029,7 @@ Public Class Form1
 
         StatusBar1.Text = "Please Wait. Navigating to URL."
         Try
-            AxWebBrowser1.Navigate2(NavBox.Text.ToString)
+            AxWebBrowser1.Navigate2(NavBox.Text)
         Catch
             StatusBar1.Text = "Navigation Failed"
         End Try
@@ -2049,7 +2045,7 @@ Public Class Form1
         Target = NavBox.Items(index).ToString
         StatusBar1.Text = "Please Wait. Navigating to URL."
         Try
-            AxWebBrowser1.Navigate2(Target.ToString)
+            AxWebBrowser1.Navigate2(Target)
 
         Catch
             StatusBar1.Text = "Navigation Failed"
@@ -2207,8 +2203,6 @@ Public Class Form1
                 Me.Hide()
             End If
         Catch Ex As Exception
-            Dim Msg As String
-            Msg = Ex.Message
         End Try
 
     End Sub
@@ -2317,7 +2311,7 @@ Public Class Form1
         strHelpFileName = optionHelpPath & "techquestion.html"
         StatusBar1.Text = "Please Wait. Navigating to JalteVo Technical Question Page."
         Try
-            AxWebBrowser1.Navigate2(strHelpFileName.ToString)
+            AxWebBrowser1.Navigate2(strHelpFileName)
 
         Catch
             AxWebBrowser1.Stop()
@@ -2334,7 +2328,7 @@ Public Class Form1
         strHelpFileName = optionHelpPath & "problemreport.html"
         StatusBar1.Text = "Please Wait. Navigating to JalteVo Problem Report Page."
         Try
-            AxWebBrowser1.Navigate2(strHelpFileName.ToString)
+            AxWebBrowser1.Navigate2(strHelpFileName)
 
         Catch
             AxWebBrowser1.Stop()
@@ -2351,7 +2345,7 @@ Public Class Form1
         strHelpFileName = optionHelpPath & "enhancement.html"
         StatusBar1.Text = "Please Wait. Navigating to JalteVo Enhancement Request Page."
         Try
-            AxWebBrowser1.Navigate2(strHelpFileName.ToString)
+            AxWebBrowser1.Navigate2(strHelpFileName)
 
         Catch
             AxWebBrowser1.Stop()
@@ -2381,7 +2375,7 @@ Public Class Form1
 
         StatusBar1.Text = "Please Wait. Navigating to JalteVo Purchase Request Page."
         Try
-            AxWebBrowser1.Navigate2(strHelpFileName.ToString)
+            AxWebBrowser1.Navigate2(strHelpFileName)
         Catch
             AxWebBrowser1.Stop()
             StatusBar1.Text = "Navigation Failed"

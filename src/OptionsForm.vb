@@ -106,36 +106,32 @@ Public Class OptionsForm
     ''' </summary>
     Private Sub OptionsForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        ' bool is always True, so these tests equal a plain If on the field.
-        Dim bool As Boolean = (1 = 1)
-        ' With Option Strict Off the integers convert to CheckState: 1 is Checked and 0 is
-        ' Unchecked. Indeterminate (2) matches neither test in the handlers, so the field is left
-        ' as it was.
-        If m_optionScanOAC = bool Then CheckBoxOAC.CheckState = 1
-        If Not m_optionScanOAC Then CheckBoxOAC.CheckState = 0
+        ' Indeterminate matches neither test in the handlers, so the field is left as it was.
+        If m_optionScanOAC Then CheckBoxOAC.CheckState = CheckState.Checked
+        If Not m_optionScanOAC Then CheckBoxOAC.CheckState = CheckState.Unchecked
 
         m_IgnoreFlag = True
-        If m_optionNoReport = bool Then CheckBoxNoReport.CheckState = 1
-        If Not m_optionNoReport Then CheckBoxNoReport.CheckState = 0
+        If m_optionNoReport Then CheckBoxNoReport.CheckState = CheckState.Checked
+        If Not m_optionNoReport Then CheckBoxNoReport.CheckState = CheckState.Unchecked
         m_IgnoreFlag = False
 
-        If m_optionScanHL Then CheckBoxHL.CheckState = 1
-        If Not m_optionScanHL Then CheckBoxHL.CheckState = 0
+        If m_optionScanHL Then CheckBoxHL.CheckState = CheckState.Checked
+        If Not m_optionScanHL Then CheckBoxHL.CheckState = CheckState.Unchecked
 
-        If m_optionScanCasino Then CheckBoxCasino.CheckState = 1
-        If Not m_optionScanCasino Then CheckBoxCasino.CheckState = 0
+        If m_optionScanCasino Then CheckBoxCasino.CheckState = CheckState.Checked
+        If Not m_optionScanCasino Then CheckBoxCasino.CheckState = CheckState.Unchecked
 
-        If m_optionScanUser Then CheckBoxUser.CheckState = 1
-        If Not m_optionScanUser Then CheckBoxUser.CheckState = 0
+        If m_optionScanUser Then CheckBoxUser.CheckState = CheckState.Checked
+        If Not m_optionScanUser Then CheckBoxUser.CheckState = CheckState.Unchecked
 
-        If m_optionScanBrokenLinks Then CheckBoxBrokenLinks.CheckState = 1
-        If Not m_optionScanBrokenLinks Then CheckBoxBrokenLinks.CheckState = 0
+        If m_optionScanBrokenLinks Then CheckBoxBrokenLinks.CheckState = CheckState.Checked
+        If Not m_optionScanBrokenLinks Then CheckBoxBrokenLinks.CheckState = CheckState.Unchecked
 
-        If m_optionCryptoRedirect Then CheckBoxRedirectLinks.CheckState = 1
-        If Not m_optionCryptoRedirect Then CheckBoxRedirectLinks.CheckState = 0
+        If m_optionCryptoRedirect Then CheckBoxRedirectLinks.CheckState = CheckState.Checked
+        If Not m_optionCryptoRedirect Then CheckBoxRedirectLinks.CheckState = CheckState.Unchecked
 
-        If m_optionScanHTMLDoctor Then CheckBoxHTMLDoctor.CheckState = 1
-        If Not m_optionScanHTMLDoctor Then CheckBoxHTMLDoctor.CheckState = 0
+        If m_optionScanHTMLDoctor Then CheckBoxHTMLDoctor.CheckState = CheckState.Checked
+        If Not m_optionScanHTMLDoctor Then CheckBoxHTMLDoctor.CheckState = CheckState.Unchecked
 
         ReportPathText.Text = m_optionReportPath
         HelpPathText.Text = m_optionHelpPath
@@ -189,91 +185,91 @@ Public Class OptionsForm
         ' CheckBox1 to CheckBox6 are the e-mail triggers: adult content, hate language, gambling,
         ' user dictionary, broken or redirected links, and HTML errors.
         If m_EmailOAC Then
-            CheckBox1.CheckState = 1
+            CheckBox1.CheckState = CheckState.Checked
         Else
-            CheckBox1.CheckState = 0
+            CheckBox1.CheckState = CheckState.Unchecked
         End If
 
         If m_EmailHL Then
-            CheckBox2.CheckState = 1
+            CheckBox2.CheckState = CheckState.Checked
         Else
-            CheckBox2.CheckState = 0
+            CheckBox2.CheckState = CheckState.Unchecked
         End If
 
         If m_EmailCasino Then
-            CheckBox3.CheckState = 1
+            CheckBox3.CheckState = CheckState.Checked
         Else
-            CheckBox3.CheckState = 0
+            CheckBox3.CheckState = CheckState.Unchecked
         End If
 
         If m_EmailUser Then
-            CheckBox4.CheckState = 1
+            CheckBox4.CheckState = CheckState.Checked
         Else
-            CheckBox4.CheckState = 0
+            CheckBox4.CheckState = CheckState.Unchecked
         End If
 
         If m_EmailBroke Then
-            CheckBox5.CheckState = 1
+            CheckBox5.CheckState = CheckState.Checked
         Else
-            CheckBox5.CheckState = 0
+            CheckBox5.CheckState = CheckState.Unchecked
         End If
 
         If m_EmailHTMLError Then
-            CheckBox6.CheckState = 1
+            CheckBox6.CheckState = CheckState.Checked
         Else
-            CheckBox6.CheckState = 0
+            CheckBox6.CheckState = CheckState.Unchecked
         End If
 
     End Sub
 
     Private Sub CheckBoxOAC_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxOAC.CheckedChanged
-        If CheckBoxOAC.CheckState = 1 Then m_optionScanOAC = True
-        If CheckBoxOAC.CheckState = 0 Then m_optionScanOAC = False
+        If CheckBoxOAC.CheckState = CheckState.Checked Then m_optionScanOAC = True
+        If CheckBoxOAC.CheckState = CheckState.Unchecked Then m_optionScanOAC = False
     End Sub
 
     Private Sub CheckBoxNoReport_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxNoReport.CheckedChanged
 
         Dim returnValue As Integer
 
-        If CheckBoxNoReport.CheckState = 1 Then m_optionNoReport = True
+        If CheckBoxNoReport.CheckState = CheckState.Checked Then m_optionNoReport = True
         ' The prompt appears only when the user clears the box, not during Load. Answering No
-        ' re-checks it, which re-enters this handler with state 1, so m_optionNoReport ends up
+        ' re-checks it, which re-enters this handler checked, so m_optionNoReport ends up
         ' True and no second prompt is shown.
-        If CheckBoxNoReport.CheckState = 0 And Not m_IgnoreFlag Then
+        If CheckBoxNoReport.CheckState = CheckState.Unchecked And Not m_IgnoreFlag Then
             returnValue = MsgBox("Warning : To locate web pages with offensive content, keywords that are offensive must be searched for. By turning on this option you agree that you wish to view any offensive keywords that JalteVo may happen to find. Are you older than 18 years of age and do you wish to view the offensive keywords?", MsgBoxStyle.YesNo, "Agreement Required !")
             If returnValue = MsgBoxResult.Yes Then m_optionNoReport = False
             If returnValue = MsgBoxResult.No Then
                 m_optionNoReport = True
-                CheckBoxNoReport.CheckState = 1
+                CheckBoxNoReport.CheckState = CheckState.Checked
             End If
         End If
 
     End Sub
 
     Private Sub CheckBoxHL_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxHL.CheckedChanged
-        If CheckBoxHL.CheckState = 1 Then m_optionScanHL = True
-        If CheckBoxHL.CheckState = 0 Then m_optionScanHL = False
+        If CheckBoxHL.CheckState = CheckState.Checked Then m_optionScanHL = True
+        If CheckBoxHL.CheckState = CheckState.Unchecked Then m_optionScanHL = False
     End Sub
 
     Private Sub CheckBoxCasino_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxCasino.CheckedChanged
-        If CheckBoxCasino.CheckState = 1 Then m_optionScanCasino = True
-        If CheckBoxCasino.CheckState = 0 Then m_optionScanCasino = False
+        If CheckBoxCasino.CheckState = CheckState.Checked Then m_optionScanCasino = True
+        If CheckBoxCasino.CheckState = CheckState.Unchecked Then m_optionScanCasino = False
 
     End Sub
 
     Private Sub CheckBoxBrokenLinks_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxBrokenLinks.CheckedChanged
-        If CheckBoxBrokenLinks.CheckState = 1 Then m_optionScanBrokenLinks = True
-        If CheckBoxBrokenLinks.CheckState = 0 Then m_optionScanBrokenLinks = False
+        If CheckBoxBrokenLinks.CheckState = CheckState.Checked Then m_optionScanBrokenLinks = True
+        If CheckBoxBrokenLinks.CheckState = CheckState.Unchecked Then m_optionScanBrokenLinks = False
     End Sub
 
     Private Sub CheckBoxUser_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxUser.CheckedChanged
-        If CheckBoxUser.CheckState = 1 Then m_optionScanUser = True
-        If CheckBoxUser.CheckState = 0 Then m_optionScanUser = False
+        If CheckBoxUser.CheckState = CheckState.Checked Then m_optionScanUser = True
+        If CheckBoxUser.CheckState = CheckState.Unchecked Then m_optionScanUser = False
     End Sub
 
     Private Sub CheckBoxHTMLDoctor_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxHTMLDoctor.CheckedChanged
-        If CheckBoxHTMLDoctor.CheckState = 1 Then m_optionScanHTMLDoctor = True
-        If CheckBoxHTMLDoctor.CheckState = 0 Then m_optionScanHTMLDoctor = False
+        If CheckBoxHTMLDoctor.CheckState = CheckState.Checked Then m_optionScanHTMLDoctor = True
+        If CheckBoxHTMLDoctor.CheckState = CheckState.Unchecked Then m_optionScanHTMLDoctor = False
     End Sub
 
 
@@ -324,10 +320,10 @@ Public Class OptionsForm
     ''' </summary>
     Private Sub ButtonOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonOK.Click
         'check if no scan option is checked then give user an alert
-        If CheckBoxOAC.CheckState = 0 And CheckBoxHL.CheckState = 0 And CheckBoxCasino.CheckState = 0 And CheckBoxUser.CheckState = 0 And CheckBoxBrokenLinks.CheckState = 0 And CheckBoxRedirectLinks.CheckState = 0 And CheckBoxHTMLDoctor.CheckState = 0 Then
+        If CheckBoxOAC.CheckState = CheckState.Unchecked And CheckBoxHL.CheckState = CheckState.Unchecked And CheckBoxCasino.CheckState = CheckState.Unchecked And CheckBoxUser.CheckState = CheckState.Unchecked And CheckBoxBrokenLinks.CheckState = CheckState.Unchecked And CheckBoxRedirectLinks.CheckState = CheckState.Unchecked And CheckBoxHTMLDoctor.CheckState = CheckState.Unchecked Then
             MsgBox("You have turned off all scan options. Since this would actually leave XAlert with nothing to scan, the Adult Content checkbox is being turned back on.", , "JalteVo - Unusual Condition Detected")
             ' This raises CheckBoxOAC_CheckedChanged, which already sets m_optionScanOAC.
-            CheckBoxOAC.CheckState = 1
+            CheckBoxOAC.CheckState = CheckState.Checked
             m_optionScanOAC = True
             Exit Sub
         End If

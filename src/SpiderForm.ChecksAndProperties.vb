@@ -682,7 +682,6 @@ Partial Public Class SpiderForm
         Catch ex As Exception
             ' Any exception here is discarded, so a failure to read or change the window state
             ' never interrupts the scan.
-            Dim exs As String = ex.Message
         End Try
     End Sub
 

@@ -416,7 +416,6 @@ Partial Public Class SpiderForm
             Me.StartPosition = FormStartPosition.CenterScreen
 
         Catch ex2 As Exception
-            Dim tmpErr As String = ex2.Message
         End Try
 
         Initialize()
@@ -600,11 +599,9 @@ Partial Public Class SpiderForm
     ''' </summary>
     Private Sub AddNewItem()
 
-        Dim intVal As Integer = 0
-
         ' add a new element to the array
         m_idx = ParentURL.Add("")
-        m_idx = UrlType.Add(intVal)
+        m_idx = UrlType.Add(0)
         m_idx = Spidered.Add(False)
         m_idx = Scanned.Add(False)
         m_idx = OACDictionaryMatch.Add("")

@@ -47,8 +47,7 @@ Partial Public Class SpiderForm
         m_FileName = m_FileName & "-" & Format(Now, "dd")
         m_FileName = m_FileName & "-" & Format(Now, "yyyy")
         Dim strTime1, strTime2 As String
-        strTime1 = New String(Format(Now, "HH:mm:ss"))
-        strTime2 = New String("")
+        strTime1 = Format(Now, "HH:mm:ss")
         strTime2 = strTime1.Replace(":", "")
         m_FileName = m_FileName & "-" & strTime2
         m_FileName = m_FileName & ".html"
@@ -143,9 +142,9 @@ Partial Public Class SpiderForm
                     If wordCount = 0 Then wordCount = 1 ' so at least one keyword is reported!
                     '/// end count word matches
 
-                    AlternatePrint = CStr("<tr><td><font face=verdana size=2><a href=""" & HttpUtility.HtmlEncode(CStr(URL(i))) & """" & ">" & HttpUtility.HtmlEncode(CStr(URL(i))) & "</a><br>" & wordCount & " dictionary matches found.</td><td><font face=verdana size=2><a href=" & Chr(34) & HttpUtility.HtmlEncode(CStr(ParentURL(i))) & Chr(34) & ">" & HttpUtility.HtmlEncode(CStr(ParentURL(i))) & "</td></tr>" & vbCrLf)
+                    AlternatePrint = "<tr><td><font face=verdana size=2><a href=""" & HttpUtility.HtmlEncode(CStr(URL(i))) & """" & ">" & HttpUtility.HtmlEncode(CStr(URL(i))) & "</a><br>" & wordCount & " dictionary matches found.</td><td><font face=verdana size=2><a href=" & Chr(34) & HttpUtility.HtmlEncode(CStr(ParentURL(i))) & Chr(34) & ">" & HttpUtility.HtmlEncode(CStr(ParentURL(i))) & "</td></tr>" & vbCrLf
                 Else
-                    AlternatePrint = CStr("<tr><td><font face=verdana size=2><a href=""" & HttpUtility.HtmlEncode(CStr(URL(i))) & """" & ">" & HttpUtility.HtmlEncode(CStr(URL(i))) & "</a><br>Matched Keyword List : " & OACDictionaryMatch(i) & "</td><td><font face=verdana size=2><a href=" & Chr(34) & HttpUtility.HtmlEncode(CStr(ParentURL(i))) & Chr(34) & ">" & HttpUtility.HtmlEncode(CStr(ParentURL(i))) & "</td></tr>" & vbCrLf)
+                    AlternatePrint = "<tr><td><font face=verdana size=2><a href=""" & HttpUtility.HtmlEncode(CStr(URL(i))) & """" & ">" & HttpUtility.HtmlEncode(CStr(URL(i))) & "</a><br>Matched Keyword List : " & OACDictionaryMatch(i) & "</td><td><font face=verdana size=2><a href=" & Chr(34) & HttpUtility.HtmlEncode(CStr(ParentURL(i))) & Chr(34) & ">" & HttpUtility.HtmlEncode(CStr(ParentURL(i))) & "</td></tr>" & vbCrLf
                 End If
                 Print(myFile, AlternatePrint)
             End If
@@ -182,9 +181,9 @@ Partial Public Class SpiderForm
                     If wordCount = 0 Then wordCount = 1 ' so at least one keyword is reported!
                     '/// end count word matches
 
-                    AlternatePrint = CStr("<tr><td><font face=verdana size=2><a href=""" & HttpUtility.HtmlEncode(CStr(URL(i))) & """" & ">" & HttpUtility.HtmlEncode(CStr(URL(i))) & "</a><br>" & wordCount & " dictionary matches found.</td><td><font face=verdana size=2><a href=" & Chr(34) & HttpUtility.HtmlEncode(CStr(ParentURL(i))) & Chr(34) & ">" & HttpUtility.HtmlEncode(CStr(ParentURL(i))) & "</td></tr>" & vbCrLf)
+                    AlternatePrint = "<tr><td><font face=verdana size=2><a href=""" & HttpUtility.HtmlEncode(CStr(URL(i))) & """" & ">" & HttpUtility.HtmlEncode(CStr(URL(i))) & "</a><br>" & wordCount & " dictionary matches found.</td><td><font face=verdana size=2><a href=" & Chr(34) & HttpUtility.HtmlEncode(CStr(ParentURL(i))) & Chr(34) & ">" & HttpUtility.HtmlEncode(CStr(ParentURL(i))) & "</td></tr>" & vbCrLf
                 Else
-                    AlternatePrint = CStr("<tr><td><font face=verdana size=2><a href=""" & HttpUtility.HtmlEncode(CStr(URL(i))) & """" & ">" & HttpUtility.HtmlEncode(CStr(URL(i))) & "</a><br>Matched Keyword List : " & HLDictionaryMatch(i) & "</td><td><font face=verdana size=2><a href=" & Chr(34) & HttpUtility.HtmlEncode(CStr(ParentURL(i))) & Chr(34) & ">" & HttpUtility.HtmlEncode(CStr(ParentURL(i))) & "</td></tr>" & vbCrLf)
+                    AlternatePrint = "<tr><td><font face=verdana size=2><a href=""" & HttpUtility.HtmlEncode(CStr(URL(i))) & """" & ">" & HttpUtility.HtmlEncode(CStr(URL(i))) & "</a><br>Matched Keyword List : " & HLDictionaryMatch(i) & "</td><td><font face=verdana size=2><a href=" & Chr(34) & HttpUtility.HtmlEncode(CStr(ParentURL(i))) & Chr(34) & ">" & HttpUtility.HtmlEncode(CStr(ParentURL(i))) & "</td></tr>" & vbCrLf
                 End If
                 Print(myFile, AlternatePrint)
             End If
@@ -209,7 +208,7 @@ Partial Public Class SpiderForm
             If URL(i) = Nothing Then Exit For
             If GamblDictionaryMatch(i) <> "" Then
                 MatchCount = MatchCount + 1
-                AlternatePrint = CStr("<tr><td><font face=verdana size=2><a href=""" & HttpUtility.HtmlEncode(CStr(URL(i))) & """" & ">" & HttpUtility.HtmlEncode(CStr(URL(i))) & "</a><br>Matched Keyword List : " & GamblDictionaryMatch(i) & "</td><td><font face=verdana size=2><a href=" & Chr(34) & HttpUtility.HtmlEncode(CStr(ParentURL(i))) & Chr(34) & ">" & HttpUtility.HtmlEncode(CStr(ParentURL(i))) & "</td></tr>" & vbCrLf)
+                AlternatePrint = "<tr><td><font face=verdana size=2><a href=""" & HttpUtility.HtmlEncode(CStr(URL(i))) & """" & ">" & HttpUtility.HtmlEncode(CStr(URL(i))) & "</a><br>Matched Keyword List : " & GamblDictionaryMatch(i) & "</td><td><font face=verdana size=2><a href=" & Chr(34) & HttpUtility.HtmlEncode(CStr(ParentURL(i))) & Chr(34) & ">" & HttpUtility.HtmlEncode(CStr(ParentURL(i))) & "</td></tr>" & vbCrLf
                 Print(myFile, AlternatePrint)
             End If
         Next
@@ -237,7 +236,7 @@ Partial Public Class SpiderForm
                 If URL(i) = Nothing Then Exit For
                 If UserDictionaryMatch(i) <> "" Then
                     MatchCount = MatchCount + 1
-                    AlternatePrint = CStr("<tr><td><font face=verdana size=2><a href=""" & HttpUtility.HtmlEncode(CStr(URL(i))) & """" & ">" & HttpUtility.HtmlEncode(CStr(URL(i))) & "</a><br>Matched Keyword List : " & UserDictionaryMatch(i) & "</td><td><font face=verdana size=2><a href=" & Chr(34) & HttpUtility.HtmlEncode(CStr(ParentURL(i))) & Chr(34) & ">" & HttpUtility.HtmlEncode(CStr(ParentURL(i))) & "</td></tr>" & vbCrLf)
+                    AlternatePrint = "<tr><td><font face=verdana size=2><a href=""" & HttpUtility.HtmlEncode(CStr(URL(i))) & """" & ">" & HttpUtility.HtmlEncode(CStr(URL(i))) & "</a><br>Matched Keyword List : " & UserDictionaryMatch(i) & "</td><td><font face=verdana size=2><a href=" & Chr(34) & HttpUtility.HtmlEncode(CStr(ParentURL(i))) & Chr(34) & ">" & HttpUtility.HtmlEncode(CStr(ParentURL(i))) & "</td></tr>" & vbCrLf
                     Print(myFile, AlternatePrint)
                 End If
             Next
@@ -262,7 +261,7 @@ Partial Public Class SpiderForm
             If URL(i) = Nothing Then Exit For
             If LinkStatus(i) <> "" Then
                 MatchCount = MatchCount + 1
-                AlternatePrint = CStr("<tr><td><font face=verdana size=2><a href=""" & HttpUtility.HtmlEncode(CStr(URL(i))) & """" & ">" & HttpUtility.HtmlEncode(CStr(URL(i))) & "</a><br>" & HttpUtility.HtmlEncode(CStr(LinkStatus(i))) & "</td><td><font face=verdana size=2><a href=" & Chr(34) & HttpUtility.HtmlEncode(CStr(ParentURL(i))) & Chr(34) & ">" & HttpUtility.HtmlEncode(CStr(ParentURL(i))) & "</td></tr>" & vbCrLf)
+                AlternatePrint = "<tr><td><font face=verdana size=2><a href=""" & HttpUtility.HtmlEncode(CStr(URL(i))) & """" & ">" & HttpUtility.HtmlEncode(CStr(URL(i))) & "</a><br>" & HttpUtility.HtmlEncode(CStr(LinkStatus(i))) & "</td><td><font face=verdana size=2><a href=" & Chr(34) & HttpUtility.HtmlEncode(CStr(ParentURL(i))) & Chr(34) & ">" & HttpUtility.HtmlEncode(CStr(ParentURL(i))) & "</td></tr>" & vbCrLf
                 Print(myFile, AlternatePrint)
             End If
         Next
@@ -290,7 +289,7 @@ Partial Public Class SpiderForm
                 If HTMLWarning(i) <> "" Then TempLine = TempLine & HTMLWarning(i)
                 If HTMLRecommendation(i) <> "" Then TempLine = TempLine & HTMLRecommendation(i)
                 MatchCount = MatchCount + 1
-                AlternatePrint = CStr("<tr valign=top><td><font face=verdana size=2><a href=""" & HttpUtility.HtmlEncode(CStr(URL(i))) & """" & ">" & HttpUtility.HtmlEncode(CStr(URL(i))) & "</a></td><td><font face=verdana size=2>" & TempLine & "</td></tr>" & vbCrLf)
+                AlternatePrint = "<tr valign=top><td><font face=verdana size=2><a href=""" & HttpUtility.HtmlEncode(CStr(URL(i))) & """" & ">" & HttpUtility.HtmlEncode(CStr(URL(i))) & "</a></td><td><font face=verdana size=2>" & TempLine & "</td></tr>" & vbCrLf
                 Print(myFile, AlternatePrint)
             End If
             TempLine = ""

@@ -49,7 +49,7 @@ Partial Public Class SpiderForm
             srHTML = New StreamReader(objResponse.GetResponseStream())
             strHTML = srHTML.ReadToEnd()
             objResponse.Close()
-            m_WebString = strHTML.ToString
+            m_WebString = strHTML
             ' This captures an href value up to whitespace, '>' or a quote. The lookahead skips
             ' '#', mailto, news, location. and javascript values, and any href value that contains
             ' css, ico or this.
@@ -83,7 +83,7 @@ Partial Public Class SpiderForm
                             AddNewItem()    'Increase the array dimension
                             UrlType(m_idx) = 1
                             URL(m_idx) = sUrl        'Add url to the array
-                            ParentURL(m_idx) = strURIThatGotUsHere.ToString      'Tracks  the page where link was found
+                            ParentURL(m_idx) = strURIThatGotUsHere      'Tracks  the page where link was found
                             m_iInternalCount = m_iInternalCount + 1  'Increments the number of internal links recorded.
                         End If
 
@@ -92,7 +92,7 @@ Partial Public Class SpiderForm
                             AddNewItem()
                             UrlType(m_idx) = 2  'Marks the Index number for external links
                             URL(m_idx) = sUrl
-                            ParentURL(m_idx) = strURIThatGotUsHere.ToString
+                            ParentURL(m_idx) = strURIThatGotUsHere
                             Spidered(m_idx) = True
                             m_iExternalCount = m_iExternalCount + 1  'Increments the number of external links recorded.
                         End If
@@ -126,7 +126,7 @@ Partial Public Class SpiderForm
                             AddNewItem()    'Increase the array dimension
                             UrlType(m_idx) = 1
                             URL(m_idx) = sUrl        'Add url to the array
-                            ParentURL(m_idx) = strURIThatGotUsHere.ToString      'Tracks  the page where link was found
+                            ParentURL(m_idx) = strURIThatGotUsHere      'Tracks  the page where link was found
                             m_iInternalCount = m_iInternalCount + 1  'Increments the number of internal links recorded.
                         End If
 
@@ -135,7 +135,7 @@ Partial Public Class SpiderForm
                             AddNewItem()
                             UrlType(m_idx) = 2  'Marks the Index number for external links
                             URL(m_idx) = sUrl
-                            ParentURL(m_idx) = strURIThatGotUsHere.ToString
+                            ParentURL(m_idx) = strURIThatGotUsHere
                             Spidered(m_idx) = True
                             m_iExternalCount = m_iExternalCount + 1  'Increments the number of external links recorded.
                         End If
@@ -154,11 +154,11 @@ Partial Public Class SpiderForm
             ' lists.
             m_iError = m_iError + 1          'Tracks exceptions during spidering
             tmpError = ""
-            tmpError = "Web Exception : " & wex.Message & " [" & inputURL.ToString & "]" & vbCrLf & vbCrLf
+            tmpError = "Web Exception : " & wex.Message & " [" & inputURL & "]" & vbCrLf & vbCrLf
         Catch ex As Exception
             m_iError = m_iError + 1
             tmpError = ""
-            tmpError = "General Exception : " & ex.Message & " [" & inputURL.ToString & "]" & vbCrLf & vbCrLf
+            tmpError = "General Exception : " & ex.Message & " [" & inputURL & "]" & vbCrLf & vbCrLf
         End Try
     End Function
 
